@@ -1,0 +1,55 @@
+Imports System.Net.Mail
+Public Class Master_Mail
+	Private Msg As String
+	Private Sub Button_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Ok.Click
+
+		Dim w_Smtp As String
+		w_Smtp = Smtp_Box.Text
+
+		If w_Smtp = "" Then
+			Msg = "SMTPが未記入です" _
+				& vbCr & "確認したうえOKボタンを再び押してください"
+			MessageBox.Show(Msg, "SMTP未入力")
+			Exit Sub
+		End If
+
+		Dim mailMsg As MailMessage
+
+		Dim addrFrom As New MailAddress(m_INIData.MAILData)
+		Dim addrTo As New MailAddress(m_INIData.MAILData)
+		mailMsg = New MailMessage(addrFrom, addrTo)
+		mailMsg.Subject = "【パスかり】パスワード"
+		mailMsg.BodyEncoding = System.Text.Encoding.UTF8
+		mailMsg.Body = "登録されているパスワード【" & m_INIData.MASTERPass & "】"
+
+		' SMTPオブジェクト
+		Dim client As New SmtpClient(Smtp_Box.Text)
+
+		Try
+			client.Send(mailMsg)
+
+		Catch ex As Exception
+			Msg = "SMTPが正しくありません。" _
+	& vbCr & "または、プログラム上のエラーで送信できませんでした。"
+			MessageBox.Show(Msg, "送信エラー")
+		End Try
+
+		addrFrom = Nothing
+		addrTo = Nothing
+		mailMsg = Nothing
+		client = Nothing
+
+		Me.Dispose()
+		Me.Close()
+	End Sub
+
+	Private Sub Button_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click
+		Me.Dispose()
+		Me.Close()
+	End Sub
+
+	Private Sub Master_Mail_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+		Me.Dispose()
+		Me.Close()
+	End Sub
+End Class
