@@ -726,6 +726,20 @@ Public Class DB_Class
 
 
     ''' <summary>
+    ''' プロパティ作成（ID 1 の行を一件持つ）
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub CRT_Propaty_DB()
+
+        ExecuteSql("create table プロパティ (ID INTEGER, DESIGNMode TEXT(255), MASTERMode TEXT(255), MASTERPass TEXT(255), MAILData TEXT(255))")
+
+        BeginTransaction()
+        ExecuteSqlWithParams("insert into プロパティ(ID) values(?)", "1")
+        CommitTransaction()
+
+    End Sub
+
+    ''' <summary>
     ''' プロパティより情報を読み込む
     ''' </summary>
     ''' <remarks></remarks>

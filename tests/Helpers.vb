@@ -1,0 +1,92 @@
+''' <summary>
+''' Starts the program's main window as the program does, and answers the modal windows it opens.
+''' </summary>
+Friend Module Helpers
+
+    Public ReadOnly AppPath As String = New User_Class().GetAppPath
+
+    ''' <summary>
+    ''' A first run: no data folder and no passkari.txt.
+    ''' </summary>
+    Public Function StartFresh() As PassKari
+        If IO.Directory.Exists(AppPath & "/data") Then IO.Directory.Delete(AppPath & "/data", True)
+        IO.File.Delete(AppPath & "/passkari.txt")
+        Return Start()
+    End Function
+
+    ''' <summary>
+    ''' A start with the module's shared records empty, as in a new process.
+    ''' </summary>
+    Public Function Start() As PassKari
+        m_INIData = Nothing
+        m_DBData = Nothing
+        m_DBSaveData = Nothing
+        Dim main As PassKari = PassKariTrial.My.MyProject.Forms.PassKari
+        main.Show()
+        Return main
+    End Function
+
+    Public Function Restart(ByVal main As PassKari) As PassKari
+        main.Close()
+        Return Start()
+    End Function
+
+    Public Sub AddEntry(ByVal main As PassKari, ByVal title As String, ByVal id As String, ByVal pass As String)
+        main.TitleCombo.SelectedIndex = 0
+        main.TitleText.Text = title
+        main.IdText.Text = id
+        main.PassText.Text = pass
+        main.Button_Add.PerformClick()
+    End Sub
+
+    Public Sub Choose(ByVal main As PassKari, ByVal title As String)
+        main.TitleCombo.SelectedIndex = main.TitleCombo.FindStringExact(title)
+    End Sub
+
+    Public Function Titles(ByVal main As PassKari) As String()
+        Return main.TitleCombo.Items.Cast(Of Object).Skip(1).Select(Function(item) item.ToString()).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Answers the modal windows that open next, in order, one action each. The captions of the
+    ''' windows answered are added to the list returned.
+    ''' </summary>
+    Public Function Answer(ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim done As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not done.Contains(f))
+                If dialog Is Nothing Then Exit Sub
+                done.Add(dialog)
+                captions.Add(dialog.Text)
+                Dim act As Action(Of Form) = pending.Dequeue()
+                If pending.Count = 0 Then timer.Stop()
+                act(dialog)
+            End Sub
+        timer.Start()
+        Return captions
+    End Function
+
+    Private Function Descendants(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
+    Public Function Press(ByVal button As String) As Action(Of Form)
+        Return Sub(f) Descendants(f).OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+    End Function
+
+    ''' <summary>
+    ''' Types into the window's first text box or combo box (the file name of a file dialog), then
+    ''' presses the button.
+    ''' </summary>
+    Public Function Fill(ByVal value As String, ByVal button As String) As Action(Of Form)
+        Return Sub(f)
+                   Descendants(f).First(Function(c) TypeOf c Is TextBox Or TypeOf c Is ComboBox).Text = value
+                   Press(button)(f)
+               End Sub
+    End Function
+
+End Module
