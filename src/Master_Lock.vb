@@ -20,8 +20,8 @@ Public Class Master_Lock
 	End Sub
 
 	Private Sub Button_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click
-		Me.Dispose()
 		Me.Close()
+		Me.Dispose()
 	End Sub
 
 	Private Sub Button_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Ok.Click
@@ -107,7 +107,7 @@ Public Class Master_Lock
 		clsDB = Nothing
 		clsPass = Nothing
 
-		Me.Dispose()
 		Me.Close()
+		Me.Dispose()
 	End Sub
 End Class

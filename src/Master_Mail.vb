@@ -39,17 +39,16 @@ Public Class Master_Mail
 		mailMsg = Nothing
 		client = Nothing
 
-		Me.Dispose()
 		Me.Close()
+		Me.Dispose()
 	End Sub
 
 	Private Sub Button_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click
-		Me.Dispose()
 		Me.Close()
+		Me.Dispose()
 	End Sub
 
 	Private Sub Master_Mail_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-		Me.Dispose()
 		Me.Close()
 	End Sub
 End Class

@@ -132,6 +132,33 @@ Public Class PassKari
         m_PassKari_Class.ADDBOTANLimit()
     End Sub
 
+    'バックアップボタン押下時実行
+    Private Sub Button_Backup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Backup.Click
+        Dim m_File_Class As New File_Class
+
+        m_INIData.VERSIONFlg = 0
+        Type_Select.ShowDialog()
+        If m_INIData.VERSIONFlg = 1 Then
+            m_File_Class.FileTextAct_Save()
+        End If
+    End Sub
+
+    '復元ボタン押下時実行
+    Private Sub Button_BackupLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_BackupLoad.Click
+        Dim m_File_Class As New File_Class
+
+        m_INIData.VERSIONFlg = 0
+        Type_Select.ShowDialog()
+        If m_INIData.VERSIONFlg = 1 Then
+            m_File_Class.FileTextAct_Load()
+            If m_DBData.DB_DecryptFlg = 1 Then
+                Msg = "暗号化されていないファイルのため、復元を途中で止めました。" & vbCr & _
+                      "「暗号化無」を選んで復元してください。"
+                MessageBox.Show(Msg, "復元確認")
+            End If
+        End If
+    End Sub
+
     'コピーボタン押下時実行
     Private Sub Button_TitleCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_TitleCopy.Click
         If TitleText.Text <> "" Then Clipboard.SetText(TitleText.Text)

@@ -2,7 +2,6 @@ Public Class Passkari_Production
 
     '終了プロシージャ時実行
     Private Sub Passkari_Production_Disposed(sender As System.Object, e As System.EventArgs) Handles MyBase.Disposed
-        Me.Dispose()
         Me.Close()
     End Sub
 
@@ -22,9 +21,9 @@ Public Class Passkari_Production
 
     '終了ボタン押下時起動
     Private Sub Button_Ok_Click(sender As System.Object, e As System.EventArgs) Handles Button_Ok.Click
+        Close()
         ' 消去前に呼ぶ
         Dispose() ' MyBase.Disposed()が呼ばれる
-        Close()
     End Sub
 
 End Class

@@ -4,9 +4,9 @@ Public Class Type_Select
     Private Sub Button_Cancel_Click(sender As System.Object, e As System.EventArgs) Handles Button_Cancel.Click
         '暗号化確認用ビットフラグの追加
         m_INIData.VERSIONFlg = 2
+        Me.Close()
         ' 消去前に呼ぶ
         Me.Dispose() ' MyBase.Disposed()が呼ばれる
-        Me.Close()
 
     End Sub
 
@@ -21,14 +21,13 @@ Public Class Type_Select
         ' 1 marks an OK close; VERSIONCheck is only updated on this path, so read it only when
         ' VERSIONFlg is 1.
         m_INIData.VERSIONFlg = 1
+        Me.Close()
         ' 消去前に呼ぶ
         Me.Dispose() ' MyBase.Disposed()が呼ばれる
-        Me.Close()
     End Sub
 
     '終了プロシージャ時起動
     Private Sub Version_Select_Disposed(sender As System.Object, e As System.EventArgs) Handles MyBase.Disposed
-        Me.Dispose()
         Me.Close()
     End Sub
 

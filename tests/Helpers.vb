@@ -79,12 +79,12 @@ Friend Module Helpers
     End Function
 
     ''' <summary>
-    ''' Types into the window's first text box or combo box (the file name of a file dialog), then
+    ''' Types into the window's first text box or editable combo box (a file dialog's file name), then
     ''' presses the button.
     ''' </summary>
     Public Function Fill(ByVal value As String, ByVal button As String) As Action(Of Form)
         Return Sub(f)
-                   Descendants(f).First(Function(c) TypeOf c Is TextBox Or TypeOf c Is ComboBox).Text = value
+                   Descendants(f).First(Function(c) c.GetType() Is GetType(TextBox) OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = value
                    Press(button)(f)
                End Sub
     End Function
