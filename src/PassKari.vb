@@ -46,8 +46,124 @@ Public Class PassKari
         m_DB_Class.Get_PasskariDB()
         m_DB_Class.Disconnect()
 
+        'デザインモード
+        Design_Menu.Checked = (m_INIData.DESIGNmode = "designuse")
+        If Design_Menu.Checked Then
+            Design_Set()
+        End If
+
         Dim m_PassKari_Class As New PassKari_Class
         m_PassKari_Class.ADDBOTANLimit()
+    End Sub
+
+    '画面デザイン（passkari.txt）の反映
+    Private Sub Design_Set()
+        List_Label.Text = m_INIData.LISTchar
+        Title_Label.Text = m_INIData.TITLEchar
+        Id_Label.Text = m_INIData.IDchar
+        Pass_Label.Text = m_INIData.PASSchar
+        Douitsu_Label.Text = m_INIData.DOUITSUchar
+
+        List_Label.ForeColor = ColorTranslator.FromHtml("#" & m_INIData.LISTcolor)
+        Title_Label.ForeColor = ColorTranslator.FromHtml("#" & m_INIData.TITLEcolor)
+        Id_Label.ForeColor = ColorTranslator.FromHtml("#" & m_INIData.IDcolor)
+        Pass_Label.ForeColor = ColorTranslator.FromHtml("#" & m_INIData.PASScolor)
+        Douitsu_Label.ForeColor = ColorTranslator.FromHtml("#" & m_INIData.DOUITSUcolor)
+
+        List_Label.Visible = m_INIData.LISTLABELonoff
+        Title_Label.Visible = m_INIData.TITLELABELonoff
+        Id_Label.Visible = m_INIData.IDLABELonoff
+        Pass_Label.Visible = m_INIData.PASSLABELonoff
+        Douitsu_Label.Visible = m_INIData.DOUITSULABELonoff
+
+        MainImage_Picture.Image = Image_Load(m_INIData.MainImage)
+        MainImage_Picture.Visible = m_INIData.MAINIMAGEonoff
+        Me.BackgroundImage = Image_Load(m_INIData.BACKGROUNDImage)
+
+        '1：ノーマル　2：イメージ
+        If m_INIData.BOTTANType = "2" Then
+            Button_Image_Set(Button_Backup, m_INIData.BACKUPIMAGEBottan_Up, m_INIData.BACKUPIMAGEBottan_Down)
+            Button_Image_Set(Button_BackupLoad, m_INIData.BACKUPLOADIMAGEBottan_Up, m_INIData.BACKUPLOADIMAGEBottan_Down)
+            Button_Image_Set(Button_Delete, m_INIData.DELETEIMAGEBottan_Up, m_INIData.DELETEIMAGEBottan_Down)
+            Button_Image_Set(Button_Add, m_INIData.ADDIMAGEBottan_Up, m_INIData.ADDIMAGEBottan_Down)
+            Button_Image_Set(Button_TitleCopy, m_INIData.TITLECOPYIMAGEBottan_Up, m_INIData.TITLECOPYIMAGEBottan_Down)
+            Button_Image_Set(Button_IdCopy, m_INIData.IDCOPYIMAGEBottan_Up, m_INIData.IDCOPYIMAGEBottan_Down)
+            Button_Image_Set(Button_PassCopy, m_INIData.PASSCOPYIMAGEBottan_Up, m_INIData.PASSCOPYIMAGEBottan_Down)
+        End If
+    End Sub
+
+    '画像読込み（imagesフォルダ）。GDI+ はパスの\を読まないためストリームから読む
+    Private Function Image_Load(ByVal FileName As String) As Image
+        Dim m_Utility As New User_Class
+
+        If FileName = "" Then Return Nothing
+        Using stream As New System.IO.FileStream(m_Utility.GetAppPath & "\images\" & FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Return New Bitmap(Image.FromStream(stream))
+        End Using
+    End Function
+
+    'ボタン画像（離しているとき・押したとき）
+    Private Sub Button_Image_Set(ByVal Bottan As Button, ByVal UpImage As String, ByVal DownImage As String)
+        Bottan.Image = Image_Load(UpImage)
+        Bottan.Tag = New Image() {Bottan.Image, Image_Load(DownImage)}
+    End Sub
+
+    Private Sub Button_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button_Backup.MouseDown, Button_BackupLoad.MouseDown, Button_Delete.MouseDown, Button_Add.MouseDown, Button_TitleCopy.MouseDown, Button_IdCopy.MouseDown, Button_PassCopy.MouseDown
+        If sender.Tag IsNot Nothing Then sender.Image = sender.Tag(1)
+    End Sub
+
+    Private Sub Button_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button_Backup.MouseUp, Button_BackupLoad.MouseUp, Button_Delete.MouseUp, Button_Add.MouseUp, Button_TitleCopy.MouseUp, Button_IdCopy.MouseUp, Button_PassCopy.MouseUp
+        If sender.Tag IsNot Nothing Then sender.Image = sender.Tag(0)
+    End Sub
+
+    'ボタン音（musicフォルダ）を指定回数鳴らす
+    Private Sub Music_Play(ByVal MusicName As String, ByVal MusicNum As String)
+        Dim m_Utility As New User_Class
+
+        If m_INIData.DESIGNmode <> "designuse" Or MusicName = "" Then Exit Sub
+        For i As Integer = 1 To CInt(MusicNum)
+            My.Computer.Audio.Play(m_Utility.GetAppPath & "\music\" & MusicName, AudioPlayMode.WaitToComplete)
+        Next
+    End Sub
+
+    '背景画像メニュー
+    Private Sub BackgroundImage_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackgroundImage_Menu.Click
+        Dim m_File_Class As New File_Class
+
+        m_File_Class.FileBackground_Load()
+        If m_DBData.DB_DialogFlg = 1 Then
+            Me.BackgroundImage = Image_Load(m_INIData.BACKGROUNDImage)
+        End If
+    End Sub
+
+    'メイン画像メニュー
+    Private Sub MainImage_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainImage_Menu.Click
+        Dim m_File_Class As New File_Class
+
+        m_File_Class.FileMainImage_Load()
+        If m_DBData.DB_DialogFlg = 1 Then
+            MainImage_Picture.Image = Image_Load(m_INIData.MainImage)
+            MainImage_Picture.Visible = m_INIData.MAINIMAGEonoff
+        End If
+    End Sub
+
+    'デザインモードメニュー（使用・未使用の切替え、次回起動時に反映）
+    Private Sub Design_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Design_Menu.Click
+        Dim m_DB_Class As New DB_Class
+
+        If m_INIData.DESIGNmode = "designuse" Then
+            m_INIData.DESIGNmode = "designnouse"
+        Else
+            m_INIData.DESIGNmode = "designuse"
+        End If
+
+        m_DB_Class.Connect(DB_File, -1)
+        m_DB_Class.SET_DESIGNMode_DB()
+        m_DB_Class.Disconnect()
+
+        Design_Menu.Checked = (m_INIData.DESIGNmode = "designuse")
+        Msg = "次回起動時に反映されます。"
+        MessageBox.Show(Msg, "デザインモード")
     End Sub
 
     '一覧の再読込み
@@ -93,6 +209,7 @@ Public Class PassKari
 
     '登録ボタン押下時実行（追加・編集）
     Private Sub Button_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Add.Click
+        Music_Play(m_INIData.ADDMUSICBottan, m_INIData.ADDMUSICNum)
         Dim m_DB_Class As New DB_Class
         Dim m_PassKari_Class As New PassKari_Class
 
@@ -121,6 +238,7 @@ Public Class PassKari
 
     '削除ボタン押下時実行
     Private Sub Button_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Delete.Click
+        Music_Play(m_INIData.DELETEMUSICBottan, m_INIData.DELETEMUSICNum)
         Dim m_DB_Class As New DB_Class
         Dim m_PassKari_Class As New PassKari_Class
 
@@ -134,6 +252,7 @@ Public Class PassKari
 
     'バックアップボタン押下時実行
     Private Sub Button_Backup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Backup.Click
+        Music_Play(m_INIData.BACKUPMUSICBottan, m_INIData.BACKUPMUSICNum)
         Dim m_File_Class As New File_Class
 
         m_INIData.VERSIONFlg = 0
@@ -145,6 +264,7 @@ Public Class PassKari
 
     '復元ボタン押下時実行
     Private Sub Button_BackupLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_BackupLoad.Click
+        Music_Play(m_INIData.BACKUPLOADMUSICBottan, m_INIData.BACKUPLOADMUSICNum)
         Dim m_File_Class As New File_Class
 
         m_INIData.VERSIONFlg = 0
@@ -161,14 +281,17 @@ Public Class PassKari
 
     'コピーボタン押下時実行
     Private Sub Button_TitleCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_TitleCopy.Click
+        Music_Play(m_INIData.TITLECOPYMUSICBottan, m_INIData.TITLECOPYMUSICNum)
         If TitleText.Text <> "" Then Clipboard.SetText(TitleText.Text)
     End Sub
 
     Private Sub Button_IdCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_IdCopy.Click
+        Music_Play(m_INIData.IDCOPYMUSICBottan, m_INIData.IDCOPYMUSICNum)
         If IdText.Text <> "" Then Clipboard.SetText(IdText.Text)
     End Sub
 
     Private Sub Button_PassCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PassCopy.Click
+        Music_Play(m_INIData.PASSCOPYMUSICBottan, m_INIData.PASSCOPYMUSICNum)
         If PassText.Text <> "" Then Clipboard.SetText(PassText.Text)
     End Sub
 

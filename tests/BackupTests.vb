@@ -9,6 +9,7 @@ Public Class BackupTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         main.Close()
+        Assert.Empty(Unanswered)
         IO.Directory.Delete(folder, True)
     End Sub
 

@@ -8,6 +8,7 @@ Public Class EntryTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         main.Close()
+        Assert.Empty(Unanswered)
     End Sub
 
     <Fact>

@@ -6,9 +6,13 @@ Friend Module Helpers
     Public ReadOnly AppPath As String = New User_Class().GetAppPath
 
     ''' <summary>
-    ''' A first run: no data folder and no passkari.txt.
+    ''' A first run: no data folder and no passkari.txt. The images and music folders, which the build
+    ''' puts beside the program, are made beside the tests.
     ''' </summary>
     Public Function StartFresh() As PassKari
+        Unanswered.Clear()
+        IO.Directory.CreateDirectory(AppPath & "/images")
+        IO.Directory.CreateDirectory(AppPath & "/music")
         If IO.Directory.Exists(AppPath & "/data") Then IO.Directory.Delete(AppPath & "/data", True)
         IO.File.Delete(AppPath & "/passkari.txt")
         Return Start()
@@ -17,7 +21,28 @@ Friend Module Helpers
     ''' <summary>
     ''' A start with the module's shared records empty, as in a new process.
     ''' </summary>
+    ''' <summary>
+    ''' Captions of modal windows that no answer took: each is closed after a few seconds, so that a
+    ''' test fails instead of hanging.
+    ''' </summary>
+    Public ReadOnly Unanswered As New List(Of String)
+    Private ReadOnly seen As New HashSet(Of Form)
+    Private watchdog As Timer
+
     Public Function Start() As PassKari
+        If watchdog Is Nothing Then
+            watchdog = New Timer With {.Interval = 3000}
+            AddHandler watchdog.Tick,
+                Sub()
+                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList()
+                        If Not seen.Add(f) Then
+                            Unanswered.Add(f.Text)
+                            f.Close()
+                        End If
+                    Next
+                End Sub
+            watchdog.Start()
+        End If
         m_INIData = Nothing
         m_DBData = Nothing
         m_DBSaveData = Nothing
