@@ -43,6 +43,27 @@ Public Class PassKari
 
         m_DB_Class.Connect(DB_File, -1)
         m_DB_Class.REED_Propaty_DB()
+
+        'パスワードロック
+        If m_INIData.MASTERmode = "masteruse" Then
+            If m_INIData.MAILData <> "" Then
+                Msg = "パスワードを忘れた場合は、登録したメールアドレスへ送信できます。" & vbCr & "送信しますか？"
+                If MessageBox.Show(Msg, "パスワード送信", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                    Master_Mail.ShowDialog()
+                End If
+            End If
+
+            If InputBox("パスワードを入力してください。", "パスワード確認") = m_INIData.MASTERPass Then
+                m_INIData.MASTERCheck = 1
+            Else
+                m_DB_Class.Disconnect()
+                Msg = "パスワードが違います。"
+                MessageBox.Show(Msg, "パスワード確認")
+                Me.Close()
+                Exit Sub
+            End If
+        End If
+
         m_DB_Class.Get_PasskariDB()
         m_DB_Class.Disconnect()
 
@@ -277,6 +298,16 @@ Public Class PassKari
                 MessageBox.Show(Msg, "復元確認")
             End If
         End If
+    End Sub
+
+    'パスワード設定メニュー
+    Private Sub Lock_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lock_Menu.Click
+        Master_Lock.ShowDialog()
+    End Sub
+
+    'バージョン情報メニュー
+    Private Sub Version_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Version_Menu.Click
+        Passkari_Production.ShowDialog()
     End Sub
 
     'コピーボタン押下時実行

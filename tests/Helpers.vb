@@ -10,6 +10,7 @@ Friend Module Helpers
     ''' puts beside the program, are made beside the tests.
     ''' </summary>
     Public Function StartFresh() As PassKari
+        answering.ForEach(Sub(t) t.Stop())
         Unanswered.Clear()
         IO.Directory.CreateDirectory(AppPath & "/images")
         IO.Directory.CreateDirectory(AppPath & "/music")
@@ -73,24 +74,29 @@ Friend Module Helpers
     End Function
 
     ''' <summary>
-    ''' Answers the modal windows that open next, in order, one action each. The captions of the
-    ''' windows answered are added to the list returned.
+    ''' Answers the modal windows that open next, in order, one action each; a window is answered
+    ''' again once another was answered after it. The captions of the windows answered are added to
+    ''' the list returned.
     ''' </summary>
+    Private ReadOnly answering As New List(Of Timer)
+
     Public Function Answer(ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim captions As New List(Of String)
         Dim pending As New Queue(Of Action(Of Form))(answers)
-        Dim done As New HashSet(Of Form)
+        Dim last As Form = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not done.Contains(f))
-                If dialog Is Nothing Then Exit Sub
-                done.Add(dialog)
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If dialog Is Nothing OrElse dialog Is last Then Exit Sub
+                last = dialog
                 captions.Add(dialog.Text)
                 Dim act As Action(Of Form) = pending.Dequeue()
                 If pending.Count = 0 Then timer.Stop()
-                act(dialog)
+                ' Run after this tick returns, so that a window the answer opens is answered too.
+                dialog.BeginInvoke(act, dialog)
             End Sub
+        answering.Add(timer)
         timer.Start()
         Return captions
     End Function
