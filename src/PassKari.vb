@@ -14,6 +14,7 @@ Public Class PassKari
         Dim m_DB_Class As New DB_Class
         Dim m_File_Class As New File_Class
         Dim m_Utility As New User_Class
+        Dim m_PassKari_Class As New PassKari_Class
 
         m_DBData.DB_product = 1     '試用版
         m_DBData.DB_limit = 3       '制限数
@@ -73,7 +74,6 @@ Public Class PassKari
             Design_Set()
         End If
 
-        Dim m_PassKari_Class As New PassKari_Class
         m_PassKari_Class.ADDBOTANLimit()
     End Sub
 

@@ -2,15 +2,13 @@
 ''' Backup to text and restore from text (J7, J8), answered through the program's own dialogs.
 ''' </summary>
 Public Class BackupTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private main As PassKari = StartFresh()
     Private ReadOnly folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        main.Close()
-        Assert.Empty(Unanswered)
+    Public Overrides Sub Dispose()
         IO.Directory.Delete(folder, True)
+        MyBase.Dispose()
     End Sub
 
     Private Function Encrypted(ByVal choice As Boolean) As Action(Of Form)

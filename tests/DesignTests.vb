@@ -2,15 +2,13 @@
 ''' passkari.txt, pictures, button sounds and design mode on the main window (J9–J12).
 ''' </summary>
 Public Class DesignTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private main As PassKari = StartFresh()
     Private ReadOnly made As New List(Of String)
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        main.Close()
-        Assert.Empty(Unanswered)
+    Public Overrides Sub Dispose()
         made.ForEach(AddressOf IO.File.Delete)
+        MyBase.Dispose()
     End Sub
 
     Private Function Picture(ByVal path As String, ByVal colour As Color) As String

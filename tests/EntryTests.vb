@@ -2,14 +2,7 @@
 ''' The main window's entry jobs (J1–J6), run through the program's own start.
 ''' </summary>
 Public Class EntryTests
-    Implements IDisposable
-
-    Private main As PassKari = StartFresh()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        main.Close()
-        Assert.Empty(Unanswered)
-    End Sub
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub FirstStartMakesTheDatabaseAndSettingsAndListsNothing()

@@ -121,3 +121,18 @@ Friend Module Helpers
     End Function
 
 End Module
+
+''' <summary>
+''' A test on the main window of a first run; the window is closed after it, and the test fails
+''' when a window was left unanswered.
+''' </summary>
+Public MustInherit Class MainWindowTest
+    Implements IDisposable
+
+    Protected main As PassKari = StartFresh()
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        main.Close()
+        Assert.Empty(Unanswered)
+    End Sub
+End Class

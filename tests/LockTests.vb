@@ -2,14 +2,7 @@
 ''' Password lock, mail reminder and version information (J13–J16).
 ''' </summary>
 Public Class LockTests
-    Implements IDisposable
-
-    Private main As PassKari = StartFresh()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        main.Close()
-        Assert.Empty(Unanswered)
-    End Sub
+    Inherits MainWindowTest
 
     Private Function LockSetting(ByVal locked As Boolean, ByVal pass As String, ByVal check As String, ByVal mail As String) As Action(Of Form)
         Return Sub(f)
