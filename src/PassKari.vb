@@ -230,9 +230,10 @@ Public Class PassKari
 
     '登録ボタン押下時実行（追加・編集）
     Private Sub Button_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Add.Click
-        Music_Play(m_INIData.ADDMUSICBottan, m_INIData.ADDMUSICNum)
         Dim m_DB_Class As New DB_Class
         Dim m_PassKari_Class As New PassKari_Class
+
+        Music_Play(m_INIData.ADDMUSICBottan, m_INIData.ADDMUSICNum)
 
         m_DBSaveData.DB_Passkari_Title = TitleText.Text
         m_DBSaveData.DB_Passkari_Id = IdText.Text
@@ -259,9 +260,10 @@ Public Class PassKari
 
     '削除ボタン押下時実行
     Private Sub Button_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Delete.Click
-        Music_Play(m_INIData.DELETEMUSICBottan, m_INIData.DELETEMUSICNum)
         Dim m_DB_Class As New DB_Class
         Dim m_PassKari_Class As New PassKari_Class
+
+        Music_Play(m_INIData.DELETEMUSICBottan, m_INIData.DELETEMUSICNum)
 
         m_DB_Class.Connect(DB_File, -1)
         m_DB_Class.Delete_PasskariDB()
@@ -273,8 +275,9 @@ Public Class PassKari
 
     'バックアップボタン押下時実行
     Private Sub Button_Backup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Backup.Click
-        Music_Play(m_INIData.BACKUPMUSICBottan, m_INIData.BACKUPMUSICNum)
         Dim m_File_Class As New File_Class
+
+        Music_Play(m_INIData.BACKUPMUSICBottan, m_INIData.BACKUPMUSICNum)
 
         m_INIData.VERSIONFlg = 0
         Type_Select.ShowDialog()
@@ -285,8 +288,9 @@ Public Class PassKari
 
     '復元ボタン押下時実行
     Private Sub Button_BackupLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_BackupLoad.Click
-        Music_Play(m_INIData.BACKUPLOADMUSICBottan, m_INIData.BACKUPLOADMUSICNum)
         Dim m_File_Class As New File_Class
+
+        Music_Play(m_INIData.BACKUPLOADMUSICBottan, m_INIData.BACKUPLOADMUSICNum)
 
         m_INIData.VERSIONFlg = 0
         Type_Select.ShowDialog()
