@@ -118,8 +118,9 @@ Public Class PassKari
         Dim m_Utility As New User_Class
 
         If FileName = "" Then Return Nothing
-        Using stream As New System.IO.FileStream(m_Utility.GetAppPath & "\images\" & FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            Return New Bitmap(Image.FromStream(stream))
+        Using stream As New System.IO.FileStream(m_Utility.GetAppPath & "\images\" & FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read), _
+              picture As Image = Image.FromStream(stream)
+            Return New Bitmap(picture)
         End Using
     End Function
 
