@@ -76,6 +76,7 @@ Partial Class Master_Lock
 		'
 		'Button_Cancel
 		'
+		Me.Button_Cancel.BackColor = System.Drawing.SystemColors.Control
 		Me.Button_Cancel.Location = New System.Drawing.Point(212, 161)
 		Me.Button_Cancel.Name = "Button_Cancel"
 		Me.Button_Cancel.Size = New System.Drawing.Size(75, 23)
@@ -85,6 +86,7 @@ Partial Class Master_Lock
 		'
 		'Button_Ok
 		'
+		Me.Button_Ok.BackColor = System.Drawing.SystemColors.Control
 		Me.Button_Ok.Location = New System.Drawing.Point(131, 161)
 		Me.Button_Ok.Name = "Button_Ok"
 		Me.Button_Ok.Size = New System.Drawing.Size(75, 23)

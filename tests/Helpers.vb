@@ -20,9 +20,6 @@ Friend Module Helpers
     End Function
 
     ''' <summary>
-    ''' A start with the module's shared records empty, as in a new process.
-    ''' </summary>
-    ''' <summary>
     ''' Captions of modal windows that no answer took: each is closed after a few seconds, so that a
     ''' test fails instead of hanging.
     ''' </summary>
@@ -30,6 +27,9 @@ Friend Module Helpers
     Private ReadOnly seen As New HashSet(Of Form)
     Private watchdog As Timer
 
+    ''' <summary>
+    ''' A start with the module's shared records empty, as in a new process.
+    ''' </summary>
     Public Function Start() As PassKari
         If watchdog Is Nothing Then
             watchdog = New Timer With {.Interval = 3000}
