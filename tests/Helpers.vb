@@ -83,12 +83,19 @@ Friend Module Helpers
     Public Function Answer(ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim captions As New List(Of String)
         Dim pending As New Queue(Of Action(Of Form))(answers)
-        Dim last As Form = Nothing
+        Dim last As Form = Nothing, waiting As Form = Nothing, since As Date
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
                 Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
                 If dialog Is Nothing OrElse dialog Is last Then Exit Sub
+                ' Mono's file dialog makes thumbnails of the pictures it lists on a thread that waits on
+                ' this one, and hangs when it is closed meanwhile: it is answered after half a second.
+                If dialog IsNot waiting Then
+                    waiting = dialog
+                    since = Date.Now
+                End If
+                If Date.Now < since.AddMilliseconds(500) AndAlso Descendants(dialog).Any(Function(c) c.GetType().Name = "MWFFileView") Then Exit Sub
                 last = dialog
                 captions.Add(dialog.Text)
                 Dim act As Action(Of Form) = pending.Dequeue()
