@@ -237,12 +237,11 @@ Public Class DB_Class
             If (_trn IsNot Nothing) Then
                 _trn.Commit()
             End If
+            ' _trn is cleared only after a commit; when Commit throws it stays, so the caller's
+            ' RollbackTransaction ends it.
+            _trn = Nothing
         Catch ex As System.Exception
             Throw New Exception("CommitTransaction Error", ex)
-        Finally
-            ' _trn is cleared even when Commit throws, so later commands run without a
-            ' transaction.
-            _trn = Nothing
         End Try
     End Sub
 
@@ -495,7 +494,7 @@ Public Class DB_Class
 
 
             'パスかり DBより該当のデータを読込み
-            Dim dt As DataTable = Me.ExecuteSqlWithParams(sqlcmd, PassKari.TitleText.Text, passclas.DBString_set(PassKari.IdText.Text), passclas.DBString_set(PassKari.PassText.Text))
+            Dim dt As DataTable = Me.ExecuteSqlWithParams(sqlcmd, PassKari.TitleText.Text.Replace("'", "’"), passclas.DBString_set(PassKari.IdText.Text), passclas.DBString_set(PassKari.PassText.Text))
 
 
             passclas = Nothing

@@ -1030,7 +1030,8 @@ Public Class File_Class
 
         Catch ex As Exception
             ' One message covers every failure, including a listed key without '='. Settings
-            ' already applied from earlier lines are kept.
+            ' already applied from earlier lines are kept, and the file is closed.
+            If reader IsNot Nothing Then reader.Close()
             Msg = "ファイル読み込みに失敗しました。。" + Chr(13) + _
                       "お手数ですが製作者までご連絡ください。"
 
@@ -1283,7 +1284,7 @@ Public Class File_Class
             sfd.FileName = "とってもパスかります.txt"
 
             '初期表示するディレクトリ
-            sfd.InitialDirectory = "デスクトップ"
+            sfd.InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Desktop)
 
             sfd.Filter = _
                 "Textファイル(*.txt)|*.txt"
@@ -1398,8 +1399,8 @@ Public Class File_Class
     Public Sub FileTextAct_Load()
 
         ' Restores entries into 管理データ from a text file the user chooses, replacing all rows. The
-        ' steps run in this order: detect the file's character set, empty the table, reset its
-        ' counter, then add the entries in file order.
+        ' steps run in this order: detect the file's character set, then add the entries in file
+        ' order, emptying the table and resetting its counter just before the first one.
         Dim m_DB_Class As New DB_Class
         Dim SQLstr As String
         Dim ReadLine As String
@@ -1436,7 +1437,7 @@ Public Class File_Class
             ofd.FileName = ""
 
             '初期表示するディレクトリ
-            ofd.InitialDirectory = "デスクトップ"
+            ofd.InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Desktop)
 
             ofd.Filter = _
                 "Textファイル(*.txt)|*.txt"
@@ -1497,50 +1498,11 @@ Public Class File_Class
 
                     reader = New System.IO.StreamReader(stream, System.Text.Encoding.GetEncoding(aplCode))
 
-                    ' The database is opened and emptied only after the user has picked a file and
-                    ' the encoding is known. Cancelling the dialog, or getting no stream, leaves
-                    ' the stored entries untouched.
+                    ' The database is opened only after the user has picked a file and the encoding
+                    ' is known, and emptied only when the file's first entry is about to be added.
+                    ' Cancelling the dialog, getting no stream, or a file with no entry to add
+                    ' leaves the stored entries untouched.
                     m_DB_Class.Connect(m_DBData.DB_Path & "\data\pass_kari.mdb", -1)
-
-                    '各データ削除
-                    Try
-                        ' Every row of 管理データ is removed before the first line of the file is
-                        ' parsed. A restore that stops early, hits the trial limit or raises an
-                        ' exception keeps only the entries added up to that point. This Try only
-                        ' reports a failed delete, and the restore then goes on adding to whatever
-                        ' rows remain.
-                        SQLstr = "delete from 管理データ"
-
-                        m_DB_Class.BeginTransaction()
-                        m_DB_Class.ExecuteSql(SQLstr, -1)
-                        m_DB_Class.CommitTransaction()
-                    Catch ex As Exception
-                        Msg = "削除に失敗しました。。" + Chr(13) + _
-                                  "お手数ですが製作者までご連絡ください。"
-
-                        MessageBox.Show(Msg, "不都合")
-
-                    End Try
-
-                    ' Resetting the counter to seed 1, step 1 makes the restored rows get ID 1, 2,
-                    ' 3 and so on in file order. Without it, Jet would continue numbering after
-                    ' the deleted rows. If the reset fails, the restore still continues and new
-                    ' IDs follow the old counter; the message shown is the "add" one.
-                    Try
-                        'カウンタ初期化
-                        SQLstr = "ALTER TABLE 管理データ ALTER COLUMN ID AUTOINCREMENT(1, 1)"
-
-                        m_DB_Class.BeginTransaction()
-                        m_DB_Class.ExecuteSql(SQLstr, -1)
-                        m_DB_Class.CommitTransaction()
-
-                    Catch ex As Exception
-                        Msg = "追加に失敗しました。。" + Chr(13) + _
-                                  "お手数ですが製作者までご連絡ください。"
-
-                        MessageBox.Show(Msg, "不都合")
-
-                    End Try
 
                     m_DB_Class.Get_PasskariDB()  '一覧取得
 
@@ -1619,14 +1581,57 @@ Public Class File_Class
                             If m_INIData.VERSIONCheck = 2 Then  '暗号化の復元
                                 ' With VERSIONCheck = 2, a result of 1 from Decrypt2Checked on the
                                 ' third line sets DB_DecryptFlg and ends the restore before this
-                                ' entry is added. Entries inserted before it stay, and the rows
-                                ' deleted at the start are not brought back.
+                                ' entry is added. Entries inserted before it stay; when it is the
+                                ' first entry, nothing has been deleted.
                                 If m_Utility.Decrypt2Checked(StrPass) = 1 Then
 
                                     m_DBData.DB_DecryptFlg = 1
                                     Exit Do
 
                                 End If
+                            End If
+
+                            ' The stored entries are emptied just before the first entry is added.
+                            If m_extension = 0 Then
+                                '各データ削除
+                                Try
+                                    ' Every row of 管理データ is removed once the file's first entry is
+                                    ' read and checked. A restore that stops after it, hits the trial
+                                    ' limit or raises an exception keeps only the entries added up to
+                                    ' that point. This Try only reports a failed delete, and the
+                                    ' restore then goes on adding to whatever rows remain.
+                                    SQLstr = "delete from 管理データ"
+
+                                    m_DB_Class.BeginTransaction()
+                                    m_DB_Class.ExecuteSql(SQLstr, -1)
+                                    m_DB_Class.CommitTransaction()
+                                Catch ex As Exception
+                                    Msg = "削除に失敗しました。。" + Chr(13) + _
+                                              "お手数ですが製作者までご連絡ください。"
+
+                                    MessageBox.Show(Msg, "不都合")
+
+                                End Try
+
+                                ' Resetting the counter to seed 1, step 1 makes the restored rows get ID 1, 2,
+                                ' 3 and so on in file order. Without it, Jet would continue numbering after
+                                ' the deleted rows. If the reset fails, the restore still continues and new
+                                ' IDs follow the old counter; the message shown is the "add" one.
+                                Try
+                                    'カウンタ初期化
+                                    SQLstr = "ALTER TABLE 管理データ ALTER COLUMN ID AUTOINCREMENT(1, 1)"
+
+                                    m_DB_Class.BeginTransaction()
+                                    m_DB_Class.ExecuteSql(SQLstr, -1)
+                                    m_DB_Class.CommitTransaction()
+
+                                Catch ex As Exception
+                                    Msg = "追加に失敗しました。。" + Chr(13) + _
+                                              "お手数ですが製作者までご連絡ください。"
+
+                                    MessageBox.Show(Msg, "不都合")
+
+                                End Try
                             End If
 
 
@@ -1693,7 +1698,9 @@ Public Class File_Class
         Catch ex As Exception
             ' An exception after the delete leaves the table with only the rows added so far. The
             ' form controls then keep their earlier contents, because the clearing above is
-            ' skipped.
+            ' skipped. The file and the database are closed here.
+            If reader IsNot Nothing Then reader.Close()
+            m_DB_Class.Disconnect()
             Msg = "ファイル読み込み（復元）に失敗しました。。" + Chr(13) + _
                     "お手数ですが製作者までご連絡ください。"
 

@@ -123,7 +123,6 @@ Partial Class Master_Lock
 		Me.Mail_Box.BackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(211, Byte), Integer))
 		Me.Mail_Box.Location = New System.Drawing.Point(104, 120)
 		Me.Mail_Box.Name = "Mail_Box"
-		Me.Mail_Box.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
 		Me.Mail_Box.Size = New System.Drawing.Size(168, 19)
 		Me.Mail_Box.TabIndex = 14
 		'

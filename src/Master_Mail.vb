@@ -13,19 +13,22 @@ Public Class Master_Mail
 			Exit Sub
 		End If
 
-		Dim mailMsg As MailMessage
+		Dim mailMsg As MailMessage = Nothing
+		Dim addrFrom As MailAddress
+		Dim addrTo As MailAddress
 
-		Dim addrFrom As New MailAddress(m_INIData.MAILData)
-		Dim addrTo As New MailAddress(m_INIData.MAILData)
-		mailMsg = New MailMessage(addrFrom, addrTo)
-		mailMsg.Subject = "【パスかり】パスワード"
-		mailMsg.BodyEncoding = System.Text.Encoding.UTF8
-		mailMsg.Body = "登録されているパスワード【" & m_INIData.MASTERPass & "】"
-
-		' SMTPオブジェクト
+		' SMTPオブジェクト（STARTTLS で暗号化して送る）
 		Dim client As New SmtpClient(Smtp_Box.Text)
+		client.EnableSsl = True
 
 		Try
+			addrFrom = New MailAddress(m_INIData.MAILData)
+			addrTo = New MailAddress(m_INIData.MAILData)
+			mailMsg = New MailMessage(addrFrom, addrTo)
+			mailMsg.Subject = "【パスかり】パスワード"
+			mailMsg.BodyEncoding = System.Text.Encoding.UTF8
+			mailMsg.Body = "登録されているパスワード【" & m_INIData.MASTERPass & "】"
+
 			client.Send(mailMsg)
 
 		Catch ex As Exception
@@ -36,7 +39,9 @@ Public Class Master_Mail
 
 		addrFrom = Nothing
 		addrTo = Nothing
+		If mailMsg IsNot Nothing Then mailMsg.Dispose()
 		mailMsg = Nothing
+		client.Dispose()
 		client = Nothing
 
 		Me.Close()

@@ -89,6 +89,15 @@ Public Class BackupTests
 
         Assert.Equal("復元確認", captions.Last())
         Assert.Equal({"A"}, Titles(main))
+
+        ' A file whose first entry fails, or one with no entry, leaves the stored entries as they were.
+        Dim plain = IO.Path.Combine(folder, "plain.txt")
+        IO.File.WriteAllText(plain, "■B" & vbLf & "　b" & vbLf & "　2" & vbLf)
+        Assert.Equal("復元確認", Restore(plain, True, Press("OK")).Last())
+        Dim empty = IO.Path.Combine(folder, "empty.txt")
+        IO.File.WriteAllText(empty, "")
+        Restore(empty, False)
+        Assert.Equal({"A"}, Titles(main))
     End Sub
 
     <Fact>

@@ -15,23 +15,35 @@ Public Class LockTests
                End Sub
     End Function
 
+    Private ReadOnly certificate As New Security.Cryptography.X509Certificates.X509Certificate2(AppPath & "/localhost.pfx", "")
+
     ''' <summary>
-    ''' A one-session SMTP receiver on this machine; gives back what the client sent.
+    ''' A one-session SMTP receiver on this machine that offers STARTTLS with the test certificate;
+    ''' gives back what the client sent.
     ''' </summary>
     Private Function Receive() As Threading.Tasks.Task(Of String)
         Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 25)
         listener.Start()
         Return Threading.Tasks.Task.Run(
             Function()
-                Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
-                      reader As New IO.StreamReader(stream), writer As New IO.StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                Using client = listener.AcceptTcpClient(), stream = client.GetStream()
                     listener.Stop()
+                    Dim reader As New IO.StreamReader(stream), writer As New IO.StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
                     Dim received As New Text.StringBuilder
                     writer.WriteLine("220 localhost")
                     Do
                         Dim line = reader.ReadLine()
                         received.AppendLine(line)
-                        If line.StartsWith("DATA") Then
+                        If line.StartsWith("EHLO") Then
+                            writer.WriteLine("250-localhost")
+                            writer.WriteLine("250 STARTTLS")
+                        ElseIf line.StartsWith("STARTTLS") Then
+                            writer.WriteLine("220 go on")
+                            Dim tls As New Net.Security.SslStream(stream)
+                            tls.AuthenticateAsServer(certificate)
+                            reader = New IO.StreamReader(tls)
+                            writer = New IO.StreamWriter(tls) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        ElseIf line.StartsWith("DATA") Then
                             writer.WriteLine("354 go on")
                             Do
                                 line = reader.ReadLine()
@@ -96,6 +108,7 @@ Public Class LockTests
         Answer(LockSetting(True, "pw1", "pw1", "me@example.org"))
         main.Lock_Menu.PerformClick()
         Dim mail = Receive()
+        Net.ServicePointManager.ServerCertificateValidationCallback = Function(sender, cert, chain, errors) cert.GetCertHashString() = certificate.GetCertHashString()
 
         Dim captions = Answer(Press("Yes"), Sub(f) CType(f, Master_Mail).Button_Ok.PerformClick(), Press("OK"),
                               Sub(f)
@@ -106,9 +119,26 @@ Public Class LockTests
 
         Assert.Equal({"パスワード送信", "Mail", "SMTP未入力", "Mail", "パスワード確認"}, captions)
         Assert.True(mail.Wait(10000))
+        Assert.Contains("STARTTLS", mail.Result)
         Assert.Contains("RCPT TO:<me@example.org>", mail.Result)
         Dim body = mail.Result.Split({vbLf & vbLf}, 2, StringSplitOptions.None)(1).Split(vbLf)(0)
         Assert.Contains("【pw1】", Text.Encoding.UTF8.GetString(Convert.FromBase64String(body)))
+        Assert.True(main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AMailAddressThatIsNoAddressGivesTheSendErrorAndTheLockGoesOn()
+        Answer(LockSetting(True, "pw1", "pw1", "me"))
+        main.Lock_Menu.PerformClick()
+
+        Dim captions = Answer(Press("Yes"),
+                              Sub(f)
+                                  CType(f, Master_Mail).Smtp_Box.Text = "localhost"
+                                  CType(f, Master_Mail).Button_Ok.PerformClick()
+                              End Sub, Press("OK"), Fill("pw1", "OK"))
+        main = Restart(main)
+
+        Assert.Equal({"パスワード送信", "Mail", "送信エラー", "パスワード確認"}, captions)
         Assert.True(main.Visible)
     End Sub
 
