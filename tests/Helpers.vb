@@ -16,6 +16,9 @@ Friend Module Helpers
         IO.Directory.CreateDirectory(AppPath & "/music")
         If IO.Directory.Exists(AppPath & "/data") Then IO.Directory.Delete(AppPath & "/data", True)
         IO.File.Delete(AppPath & "/passkari.txt")
+        ' The backup and restore dialogs open on the desktop; where it and the last folder used are
+        ' missing, Mono's dialog shows the missing desktop and refuses the name typed there.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Return Start()
     End Function
 
