@@ -1251,8 +1251,8 @@ Public Class File_Class
         ' generic message.
         Dim m_DB_Class As New DB_Class
         Dim StrDouitsu As String
-        Dim StrId As String
         Dim StrPass As String
+        Dim StrTitle As String
         Dim i As Integer
         Dim m_Datatable As System.Data.DataTable
         Dim m_Utility As New User_Class
@@ -1327,38 +1327,37 @@ Public Class File_Class
                     ' order mark is written.
                     For i = 0 To m_Datatable.Rows.Count - 1
                         StrDouitsu = ""
-                        StrId = ""
                         StrPass = ""
-                        ' Here StrPass holds the タイトル column and StrId the パスワード column. The lines
-                        ' below are written in the order title, 識別, パスワード, which is the order
-                        ' FileTextAct_Load reads them in. With VERSIONCheck = 1 the two secret
-                        ' columns are decoded through DBString_reed; the title never is.
+                        StrTitle = ""
+                        ' The lines below are written in the order title, 識別, パスワード, which is
+                        ' the order FileTextAct_Load reads them in. With VERSIONCheck = 1 the two
+                        ' secret columns are decoded through DBString_reed; the title never is.
                         If m_INIData.VERSIONCheck = 1 Then  '暗号チェック有の場合
                             StrDouitsu = m_PassKari_Class.DBString_reed(m_Datatable.Rows(i).Item("識別").ToString)
-                            StrId = m_PassKari_Class.DBString_reed(m_Datatable.Rows(i).Item("パスワード").ToString)
-                            StrPass = m_Datatable.Rows(i).Item("タイトル").ToString
+                            StrPass = m_PassKari_Class.DBString_reed(m_Datatable.Rows(i).Item("パスワード").ToString)
+                            StrTitle = m_Datatable.Rows(i).Item("タイトル").ToString
                             ' Turns the stored full-width ’ back into an ASCII apostrophe.
                             ' FileTextAct_Load reverses this on import, so a title round-trips
                             ' unchanged.
-                            StrPass = StrPass.Replace("’", "'")
+                            StrTitle = StrTitle.Replace("’", "'")
                         Else '暗号チェック無の場合
                             StrDouitsu = m_Datatable.Rows(i).Item("識別").ToString
-                            StrId = m_Datatable.Rows(i).Item("パスワード").ToString
-                            StrPass = m_Datatable.Rows(i).Item("タイトル").ToString
-                            StrPass = StrPass.Replace("’", "'")
+                            StrPass = m_Datatable.Rows(i).Item("パスワード").ToString
+                            StrTitle = m_Datatable.Rows(i).Item("タイトル").ToString
+                            StrTitle = StrTitle.Replace("’", "'")
                         End If
 
                         ' A row whose title is empty is left out of the file entirely, including
                         ' its 識別 and パスワード values.
-                        If StrPass = "" Then
+                        If StrTitle = "" Then
 
                         Else
                             ' The ■ marker, the leading full-width spaces and the blank separator
                             ' line are for the reader's eye. Import tells the three fields apart
                             ' by their position, not by these marks.
-                            writer.WriteLine("■" & StrPass)
+                            writer.WriteLine("■" & StrTitle)
                             writer.WriteLine("　" & StrDouitsu)
-                            writer.WriteLine("　" & StrId)
+                            writer.WriteLine("　" & StrPass)
                             writer.WriteLine("")
                         End If
 
