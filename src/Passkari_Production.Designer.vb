@@ -23,7 +23,7 @@ Partial Class Passkari_Production
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Passkari_Production))
-        Me.Ttile_Label = New System.Windows.Forms.Label()
+        Me.Title_Label = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Button_Ok = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -33,16 +33,16 @@ Partial Class Passkari_Production
         Me.Label6 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'Ttile_Label
+        'Title_Label
         '
-        Me.Ttile_Label.AutoSize = True
-        Me.Ttile_Label.BackColor = System.Drawing.Color.Transparent
-        Me.Ttile_Label.Font = New System.Drawing.Font("MS UI Gothic", 18.0!)
-        Me.Ttile_Label.Location = New System.Drawing.Point(12, 9)
-        Me.Ttile_Label.Name = "Ttile_Label"
-        Me.Ttile_Label.Size = New System.Drawing.Size(188, 24)
-        Me.Ttile_Label.TabIndex = 0
-        Me.Ttile_Label.Text = "とってもパスかります"
+        Me.Title_Label.AutoSize = True
+        Me.Title_Label.BackColor = System.Drawing.Color.Transparent
+        Me.Title_Label.Font = New System.Drawing.Font("MS UI Gothic", 18.0!)
+        Me.Title_Label.Location = New System.Drawing.Point(12, 9)
+        Me.Title_Label.Name = "Title_Label"
+        Me.Title_Label.Size = New System.Drawing.Size(188, 24)
+        Me.Title_Label.TabIndex = 0
+        Me.Title_Label.Text = "とってもパスかります"
         '
         'Label2
         '
@@ -127,7 +127,7 @@ Partial Class Passkari_Production
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Button_Ok)
         Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.Ttile_Label)
+        Me.Controls.Add(Me.Title_Label)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Passkari_Production"
@@ -136,7 +136,7 @@ Partial Class Passkari_Production
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Ttile_Label As System.Windows.Forms.Label
+    Friend WithEvents Title_Label As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Button_Ok As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label

@@ -12,9 +12,9 @@ Public Class Passkari_Production
             ' Only 1 and 2 are handled; any other DB_product value keeps the title set in the
             ' designer.
             Case 1  '体験版
-                Ttile_Label.Text = "とってもパスかります 試用版"
+                Title_Label.Text = "とってもパスかります 試用版"
             Case 2  'product
-                Ttile_Label.Text = "とってもパスかります"
+                Title_Label.Text = "とってもパスかります"
         End Select
 
     End Sub

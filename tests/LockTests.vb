@@ -146,7 +146,7 @@ Public Class LockTests
     Public Sub VersionInformationShowsTheTrialTitleAndClosesBackToTheWindow()
         Dim title As String = Nothing
         Answer(Sub(f)
-                   title = CType(f, Passkari_Production).Ttile_Label.Text
+                   title = CType(f, Passkari_Production).Title_Label.Text
                    CType(f, Passkari_Production).Button_Ok.PerformClick()
                End Sub)
         main.Version_Menu.PerformClick()
