@@ -27,12 +27,12 @@ Public Class Type_Select
     End Sub
 
     '終了プロシージャ時起動
-    Private Sub Version_Select_Disposed(sender As System.Object, e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub Type_Select_Disposed(sender As System.Object, e As System.EventArgs) Handles MyBase.Disposed
         Me.Close()
     End Sub
 
     'フォームロード時に実行
-    Private Sub Version_Select_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Type_Select_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' The encrypted option is the default each time the dialog loads.
         Version_1_0_Radio.Checked = False
