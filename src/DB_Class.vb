@@ -21,7 +21,7 @@ Public Class DB_Class
     Public Function MDB_CRTDATABASE(ByVal PistrMakPath As String) As Boolean
         Dim blnRtn As Boolean = False
 
-        Dim obkMakCat As ADOX.Catalog
+        Dim objMakCat As ADOX.Catalog
         Dim objColumn As ADOX.Column
         Dim objIndex As ADOX.Index
         Dim objMakTbl As ADOX.Table
@@ -35,10 +35,10 @@ Public Class DB_Class
                     + ";"
 
         Try
-            obkMakCat = New ADOX.Catalog
+            objMakCat = New ADOX.Catalog
 
             '-- データベースを作成する
-            obkMakCat.Create(strConnect)
+            objMakCat.Create(strConnect)
 
 
             '-- テーブルを作成する
@@ -53,7 +53,7 @@ Public Class DB_Class
                 .Name = strTable
 
                 '-- テーブルを所有するカタログを設定する
-                .ParentCatalog = obkMakCat
+                .ParentCatalog = objMakCat
 
                 '-- 列の作成
                 .Columns.Append("ID", ADOX.DataTypeEnum.adInteger)
@@ -73,10 +73,10 @@ Public Class DB_Class
 
 
             '-- テーブル作成
-            obkMakCat.Tables.Append(objMakTbl)
+            objMakCat.Tables.Append(objMakTbl)
 
             '-- キーの作成
-            obkMakCat.Tables(strTable).Keys.Append("keyname", ADOX.KeyTypeEnum.adKeyPrimary, "ID")
+            objMakCat.Tables(strTable).Keys.Append("keyname", ADOX.KeyTypeEnum.adKeyPrimary, "ID")
 
             ' Set only when creation, table and key all succeeded; any failure shows a message and
             ' returns False.
@@ -88,7 +88,7 @@ Public Class DB_Class
             MessageBox.Show(Msg, "不都合")
         End Try
 
-        obkMakCat = Nothing
+        objMakCat = Nothing
         objIndex = Nothing
         objColumn = Nothing
 
@@ -318,7 +318,7 @@ Public Class DB_Class
             TitleText = TitleText.Replace("’", "'")
 
             'ID、タイトルを取得し入れ込む
-            DBList = New MyComboBoxItem(DB_CS.ToString, TitleText)
+            DBList = New MyComboBoxItem(DB_CS, TitleText)
 
             'コンボボックスに追加
             PassKari.TitleCombo.Items.Add(DBList)
