@@ -1,5 +1,5 @@
 ''' <summary>
-''' Backup to text and restore from text (J7, J8), answered through the program's own dialogs.
+''' Backup to text and restore from text, answered through the program's own dialogs.
 ''' </summary>
 Public Class BackupTests
     Inherits MainWindowTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' passkari.txt, pictures, button sounds and design mode on the main window (J9–J12).
+''' passkari.txt, pictures, button sounds and design mode on the main window.
 ''' </summary>
 Public Class DesignTests
     Inherits MainWindowTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The main window's entry jobs (J1–J6), run through the program's own start.
+''' The main window's entry jobs, run through the program's own start.
 ''' </summary>
 Public Class EntryTests
     Inherits MainWindowTest

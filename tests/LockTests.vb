@@ -1,5 +1,5 @@
 ''' <summary>
-''' Password lock, mail reminder and version information (J13–J16).
+''' Password lock, mail reminder and version information.
 ''' </summary>
 Public Class LockTests
     Inherits MainWindowTest
